@@ -89,13 +89,13 @@ Public Module GlobalVariables
     End Property
 
     ' A generic method that sets a value if it has been changed.
-    Friend Function SetIfChanged(Of T)(value As T, ByRef newValue As T) As Boolean
+    Friend Function SetIfChanged(Of T)(value As T, ByRef backingField As T) As Boolean
         ' Object.Equals treats two Nothing values as equal and compares strings ordinally and
         ' case-sensitively, so a change of case alone counts as a change.
-        If Not Object.Equals(value, newValue) Then
-            ' newValue is the caller's backing field passed ByRef; it is written before True is
-            ' returned, so a subscriber reading the property sees the new value.
-            newValue = value
+        If Not Object.Equals(value, backingField) Then
+            ' The caller's backing field is written before True is returned, so a subscriber
+            ' reading the property sees the new value.
+            backingField = value
             Return True
         Else
             Return False
