@@ -105,6 +105,6 @@ Public Module GlobalVariables
     Friend Sub SubscribeToPropertyChanged(callback As Action(Of String, Object))
         ' Each call adds another handler, so a callback registered twice runs twice. Handlers run
         ' synchronously, in subscription order, on the thread that set the property.
-        AddHandler PropertyChanged, New PropertyChangedHandler(Sub(name, value) callback.Invoke(name, value))
+        AddHandler PropertyChanged, Sub(name, value) callback.Invoke(name, value)
     End Sub
 End Module
